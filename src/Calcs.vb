@@ -17,11 +17,13 @@ Public Module Calcs
         Else                                            'If the config file is not available, fill it with the initial values.
             File.Create(ConfigFile).Dispose()
             With New StreamWriter(ConfigFile, True)
+                .WriteLine("<VelmeFen>")
                 .WriteLine("Software" & CP & "Contoso Ltd" & CP & "ValdaZo")
                 .WriteLine("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Color Defaults")
                 .WriteLine("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Color Topic Overrides")
                 .WriteLine("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values")
                 .WriteLine("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix")
+                .WriteLine("</VelmeFen>")
                 .Close()
             End With
             Doc.Load(ConfigFile)                              'Reload the config file.
@@ -32,6 +34,7 @@ Public Module Calcs
             AppBackup = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppBackup")
             AppBackupF = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "AppBackupF")
             AppBackupP = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppBackupP")
+            AppConnect = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppConnect")
             AppData = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppData")
             AppDataBase = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppDataBase")
             AppDataBaseFF = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppDataBaseFF")
@@ -62,6 +65,8 @@ Public Module Calcs
             SearchFilt = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SearchFilt")
             SearchLink = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SearchLink")
             SendCorporate = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SendCorporate")
+            SiteUrl = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SiteUrl")
+            ExportDatabase = AES_Decrypt("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "EDB", GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "EDB"), ExportPassword)
             StartToday = AES_Decrypt("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "StartToday", GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "StartToday"), ExportPassword)
             AlertText = GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDal")
             BeginText = AES_Decrypt("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDbe", GetSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDbe"), ExportPassword)
@@ -244,6 +249,10 @@ Public Module Calcs
             AppBackupF = AppFolder & "\Backup"
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "AppBackupF", AppBackupF)
         End If
+        If SiteUrl = "" Then
+            SiteUrl = "https://www.contoso.example/SoltaRix/"
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SiteUrl", SiteUrl)
+        End If
         If Directory.Exists(AppFolder) = False Then Directory.CreateDirectory(AppFolder)
         If Directory.Exists(AppBackup) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppBackup)
         If Directory.Exists(AppConnect) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppConnect)
@@ -258,7 +267,7 @@ Public Module Calcs
         DownloadCount += "<br>"
         If ConfigJson = "" Then
             ConfigJson = Now().AddDays(30).ToString("MM/dd/yy")
-            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDcj", ConfigJson)
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDcj", AES_Encrypt(ConfigJson, ExportPassword))
         End If
         If BackupCount = "" Then
             BackupCount = "2"
@@ -347,11 +356,11 @@ Public Module Calcs
     Sub DownLoadFile(ByVal iFileNameD As String, ByVal iDirectory As String)
         Select Case FormatMode
             Case "Triage"
-                Dim URL As String = "https://www.contoso.example/SoltaRix/" & iFileNameD
+                Dim URL As String = SiteUrl & iFileNameD
                 Dim VAX As New Net.WebClient
                 Try
                     If iFileNameD = "SoltaRix.accde" Then
-                        VAX.DownloadFileAsync(New Uri(URL), iDirectory & "\" & iFileNameD)
+                        VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     Else : VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     End If
                 Catch ex As Net.WebException
@@ -360,11 +369,11 @@ Public Module Calcs
             Case "fabrikam"
             Case "Contososoftware"
             Case Else
-                Dim URL As String = "https://www.contoso.example/SoltaRix/" & iFileNameD
+                Dim URL As String = SiteUrl & iFileNameD
                 Dim VAX As New Net.WebClient
                 Try
                     If iFileNameD = "SoltaRix.accde" Then
-                        VAX.DownloadFileAsync(New Uri(URL), iDirectory & "\" & iFileNameD)
+                        VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     Else : VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     End If
                 Catch ex As Net.WebException
@@ -376,10 +385,10 @@ Public Module Calcs
         Dim Value As String
         Try
             Dim S As String = ""
-            Dim N As Xml.XmlNode = Doc.SelectSingleNode("Software" & CP & key)
+            Dim N As Xml.XmlNode = Doc.SelectSingleNode("VelmeFen/" & Xml.XmlConvert.EncodeName(key))
             If N Is Nothing Then
                 Dim ParentNode As Xml.XmlNode = Doc.SelectSingleNode("VelmeFen")
-                Dim NewElement As Xml.XmlElement = Doc.CreateElement(key)
+                Dim NewElement As Xml.XmlElement = Doc.CreateElement(Xml.XmlConvert.EncodeName(key))
                 NewElement.InnerText = ""
                 ParentNode.AppendChild(NewElement)
                 Doc.Save(ConfigFile)
@@ -394,7 +403,7 @@ Public Module Calcs
     End Function
     Sub WriteSetting(ByVal key As String, ByVal value As String)
         LoadConfigFile()
-        Dim N As Xml.XmlNode = Doc.SelectSingleNode("Software" & CP & key)
+        Dim N As Xml.XmlNode = Doc.SelectSingleNode("VelmeFen/" & Xml.XmlConvert.EncodeName(key))
         Try
             If value.Trim = "" Then value = "False"
             N.InnerXml = value

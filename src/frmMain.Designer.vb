@@ -1,9 +1,26 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
@@ -427,4 +444,23 @@ Partial Class frmMain
     Friend WithEvents lblProgress As Label
     Friend WithEvents pbrProgress As ProgressBar
     Private WithEvents lblWebsite As Label
+    Friend WithEvents MyToolTips As ToolTip
+    Friend WithEvents pbxHelp As PictureBox
+    Friend WithEvents pbxPort21 As PictureBox
+    Friend WithEvents btnSendEmail As Button
+    Friend WithEvents txtVersion As TextBox
+    Friend WithEvents lblInstallation As Label
+    Friend WithEvents lblReadMeFile As Label
+    Friend WithEvents lblLicenseFile As Label
+    Friend WithEvents lblDataSafe As Label
+    Friend WithEvents lblSystemMemory As Label
+    Friend WithEvents lblAntiVirus As Label
+    Friend WithEvents lblSpeedCheck As Label
+    Friend WithEvents lblAntivirusIssue As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Timer2 As Timer
+    Friend WithEvents gbxSetup As GroupBox
 End Class

@@ -1,0 +1,95 @@
+Public Class SetupTests
+    Private Shared ReadOnly DatabaseBytes As Byte() = Text.Encoding.ASCII.GetBytes("site database")
+
+    Private Shared Function NewSite() As TestSite
+        Dim Site As New TestSite
+        IO.File.WriteAllBytes(IO.Path.Combine(Site.Files, "SoltaRix.accde"), DatabaseBytes)
+        Return Site
+    End Function
+
+    <Fact>
+    Public Sub FirstStartCreatesFoldersSettingsAndDatabase()
+        Using Site = NewSite(), Window = TestSite.StartWindow()
+            For Each Folder In {"Backup", "Connect", "Data", "Logs", "Process", "Programs", "Programs/Backup", "Resources"}
+                Assert.True(IO.Directory.Exists(IO.Path.Combine(Site.AppDir, Folder)), Folder)
+            Next
+            Assert.Equal(DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "Data/Logic.accdb")))
+            Assert.False(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Data/SoltaRix.accde")))
+            LoadConfigFile()
+            Assert.Equal(Site.AppDir & "\Data", GetSetting(TestSite.Key("Default Values", "AppData")))
+            Assert.Equal("2", GetSetting(TestSite.Key("Default Values", "BackupCount")))
+            Dim FormatKey = TestSite.Key("SoltaRix", "ZDfm")
+            Assert.Equal("Triage", AES_Decrypt(FormatKey, GetSetting(FormatKey), ExportPassword))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelClosesTheWindowAndSavesTheSettings()
+        Using Site = NewSite()
+            Dim Window = TestSite.StartWindow()
+            Dim Key = TestSite.Key("Default Values", "AppDataBaseFF")
+            Assert.Equal("", GetSetting(Key))
+            Window.btnCancel.PerformClick()
+            Assert.True(Window.IsDisposed)
+            LoadConfigFile()
+            Assert.Equal("False", GetSetting(Key))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecondStartReadsTheSameValuesWithoutDownloading()
+        Using Site = NewSite(), Window = TestSite.StartWindow()
+            Dim TrialEnd = ConfigJson
+            Assert.Equal(Now.AddDays(30).ToString("MM/dd/yy"), TrialEnd)
+            Site.Dispose()
+            ConfigJson = ""
+            ExportDatabase = ""
+            LoadConfigFile()
+            ReadConfigValues()
+            Assert.Equal(TrialEnd, ConfigJson)
+            Assert.Equal("False", ExportDatabase)
+            TestSite.StartWindow().Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingKeyReadsEmptyAndIsCreatedForWriting()
+        Using Site As New TestSite
+            Dim Key = TestSite.Key("Default Values", "Not There")
+            Assert.Equal("", GetSetting(Key))
+            WriteSetting(Key, "value")
+            LoadConfigFile()
+            Assert.Equal("value", GetSetting(Key))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyValueIsStoredAsFalse()
+        Using Site As New TestSite
+            Dim Key = TestSite.Key("Default Values", "BackupCount")
+            GetSetting(Key)
+            WriteSetting(Key, "  ")
+            Assert.Equal("False", GetSetting(Key))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WrongPassPhraseDecryptsToEmpty()
+        Dim Secret = AES_Encrypt("Triage", ExportPassword)
+        Assert.Equal("Triage", AES_Decrypt("ZDfm", Secret, ExportPassword))
+        Assert.Equal("", AES_Decrypt("ZDfm", Secret, ExportPassword & "x"))
+    End Sub
+
+    <Fact>
+    Public Sub OtherFormatModeDownloadsNothing()
+        Using Site = NewSite()
+            SiteUrl = Site.Url
+            FormatMode = "fabrikam"
+            DownLoadFile("SoltaRix.accde", Site.AppDir)
+            Assert.False(IO.File.Exists(IO.Path.Combine(Site.AppDir, "SoltaRix.accde")))
+            FormatMode = "Triage"
+            DownLoadFile("SoltaRix.accde", Site.AppDir)
+            Assert.Equal(DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "SoltaRix.accde")))
+        End Using
+    End Sub
+End Class
