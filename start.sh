@@ -1,9 +1,10 @@
 #!/usr/bin/env bash
-# Builds SoltaRix, serves the stand-in site from stubs/site on
+# Builds SoltaRix and the stand-in installer, serves the stand-in site from stubs/site on
 # 127.0.0.1, points the site setting at it and starts the setup window under Mono.
 set -euo pipefail
 cd "$(dirname "$0")"
 PORT="${SITE_PORT:-8765}"
+dotnet build stubs/ZDinstall -o stubs/site/SoltaRix -v q -nologo
 dotnet build src -o out -v q -nologo
 python3 -m http.server "$PORT" --bind 127.0.0.1 --directory stubs/site >/dev/null 2>&1 &
 SITE=$!
