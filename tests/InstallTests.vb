@@ -1,7 +1,6 @@
 Public Class InstallTests
     Private Shared Function NewSite() As TestSite
         Dim Site As New TestSite
-        IO.File.WriteAllText(IO.Path.Combine(Site.Files, "SoltaRix.accde"), "")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZDinstall.exe"), IO.Path.Combine(Site.Files, "ZDinstall.exe"))
         Return Site
     End Function

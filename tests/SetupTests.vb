@@ -1,19 +1,11 @@
 Public Class SetupTests
-    Private Shared ReadOnly DatabaseBytes As Byte() = Text.Encoding.ASCII.GetBytes("site database")
-
-    Private Shared Function NewSite() As TestSite
-        Dim Site As New TestSite
-        IO.File.WriteAllBytes(IO.Path.Combine(Site.Files, "SoltaRix.accde"), DatabaseBytes)
-        Return Site
-    End Function
-
     <Fact>
     Public Sub FirstStartCreatesFoldersSettingsAndDatabase()
-        Using Site = NewSite(), Window = TestSite.StartWindow()
+        Using Site As New TestSite, Window = TestSite.StartWindow()
             For Each Folder In {"Backup", "Connect", "Data", "Logs", "Process", "Programs", "Programs/Backup", "Resources"}
                 Assert.True(IO.Directory.Exists(IO.Path.Combine(Site.AppDir, Folder)), Folder)
             Next
-            Assert.Equal(DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "Data/Logic.accdb")))
+            Assert.Equal(TestSite.DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "Data/Logic.accdb")))
             Assert.False(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Data/SoltaRix.accde")))
             LoadConfigFile()
             Assert.Equal(Site.AppDir & "\Data", GetSetting(TestSite.Key("Default Values", "AppData")))
@@ -25,7 +17,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub CancelClosesTheWindowAndSavesTheSettings()
-        Using Site = NewSite()
+        Using Site As New TestSite
             Dim Window = TestSite.StartWindow()
             Dim Key = TestSite.Key("Default Values", "AppDataBaseFF")
             Assert.Equal("", GetSetting(Key))
@@ -38,7 +30,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub SecondStartReadsTheSameValuesWithoutDownloading()
-        Using Site = NewSite(), Window = TestSite.StartWindow()
+        Using Site As New TestSite, Window = TestSite.StartWindow()
             Dim TrialEnd = ConfigJson
             Assert.Equal(Now.AddDays(30).ToString("MM/dd/yy"), TrialEnd)
             Site.Dispose()
@@ -82,14 +74,14 @@ Public Class SetupTests
 
     <Fact>
     Public Sub OtherFormatModeDownloadsNothing()
-        Using Site = NewSite()
+        Using Site As New TestSite
             SiteUrl = Site.Url
             FormatMode = "fabrikam"
             DownLoadFile("SoltaRix.accde", Site.AppDir)
             Assert.False(IO.File.Exists(IO.Path.Combine(Site.AppDir, "SoltaRix.accde")))
             FormatMode = "Triage"
             DownLoadFile("SoltaRix.accde", Site.AppDir)
-            Assert.Equal(DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "SoltaRix.accde")))
+            Assert.Equal(TestSite.DatabaseBytes, IO.File.ReadAllBytes(IO.Path.Combine(Site.AppDir, "SoltaRix.accde")))
         End Using
     End Sub
 End Class

@@ -1,10 +1,12 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Serves a temporary folder over HTTP on 127.0.0.1 as the site's SoltaRix/ folder, and
-' makes a fresh application folder whose settings point AppFolder and SiteUrl at it.
+' Serves a temporary folder holding a database file over HTTP on 127.0.0.1 as the site's
+' SoltaRix/ folder, and makes a fresh application folder whose settings point AppFolder and
+' SiteUrl at it.
 Friend Class TestSite
     Implements IDisposable
 
+    Public Shared ReadOnly DatabaseBytes As Byte() = Text.Encoding.ASCII.GetBytes("site database")
     Public ReadOnly Files As String = NewFolder()
     Public ReadOnly AppDir As String = NewFolder()
     Public ReadOnly Url As String
@@ -15,6 +17,7 @@ Friend Class TestSite
         Probe.Start()
         Url = "http://127.0.0.1:" & CType(Probe.LocalEndpoint, Net.IPEndPoint).Port & "/SoltaRix/"
         Probe.Stop()
+        IO.File.WriteAllBytes(IO.Path.Combine(Files, "SoltaRix.accde"), DatabaseBytes)
         Listener.Prefixes.Add(Url)
         Listener.Start()
         Dim Server As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
