@@ -407,7 +407,7 @@ Partial Class frmMain
         '
         'frmMain
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnDownloadZDinstall
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink

@@ -34,6 +34,17 @@ Public Class InstallTests
     End Sub
 
     <Fact>
+    Public Sub EnterAfterAgreeingDownloadsAndKeepsTheWindowOpen()
+        Using Site = NewSite(), Window = TestSite.StartWindow()
+            Window.cbxSavePassword.Checked = True
+            Window.cbxSavePassword.Focus()
+            GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Window, {Keys.Enter})
+            Assert.False(Window.IsDisposed)
+            Assert.True(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Process/ZDinstall.exe")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DownloadWithTheSiteDownLeavesRunInstallOff()
         Using Site = NewSite(), Window = TestSite.StartWindow()
             Site.Dispose()
