@@ -123,6 +123,7 @@ Public Module Calcs
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppBackup", AppBackup)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "AppBackupF", AppBackupF)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppBackupP", AppBackupP)
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppConnect", AppConnect)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppData", AppData)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppDataBase", AppDataBase)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "AppDataBaseFF", AppDataBaseFF)
@@ -153,6 +154,8 @@ Public Module Calcs
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SearchFilt", SearchFilt)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SearchLink", SearchLink)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SendCorporate", SendCorporate)
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SiteUrl", SiteUrl)
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "EDB", AES_Encrypt(ExportDatabase, ExportPassword))
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "StartToday", AES_Encrypt(StartToday, ExportPassword))
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDal", AlertText)
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDbe", AES_Encrypt(BeginText, ExportPassword))
@@ -190,7 +193,11 @@ Public Module Calcs
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDt2", AES_Encrypt(TextTwo, ExportPassword))
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDt3", AES_Encrypt(TextThree, ExportPassword))
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDta", AES_Encrypt(TargetArea, ExportPassword))
-            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDta", AES_Encrypt(TargetArea, ExportPassword))
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDtp", AES_Encrypt(TypePrefix, ExportPassword))
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDtu", AES_Encrypt(TrackUrl, ExportPassword))
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDva", AES_Encrypt(ValueAlpha, ExportPassword))
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDvp", AES_Encrypt(ValuePrefix, ExportPassword))
+            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "ZDzt", AES_Encrypt(ZoneText, ExportPassword))
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "ZDtk", AES_Encrypt(TokenKey, ExportPassword))
         Catch ex As Exception
             If InStr(UCase(System.Environment.MachineName), "ENTERP") > 0 Then
@@ -394,7 +401,7 @@ Public Module Calcs
                 Doc.Save(ConfigFile)
                 Return ""
             Else
-                Value = N.InnerXml
+                Value = N.InnerText
             End If
         Catch ex As Exception
             Value = ""
@@ -404,9 +411,10 @@ Public Module Calcs
     Sub WriteSetting(ByVal key As String, ByVal value As String)
         LoadConfigFile()
         Dim N As Xml.XmlNode = Doc.SelectSingleNode("VelmeFen/" & Xml.XmlConvert.EncodeName(key))
+        If N Is Nothing Then N = Doc.SelectSingleNode("VelmeFen").AppendChild(Doc.CreateElement(Xml.XmlConvert.EncodeName(key)))
         Try
             If value.Trim = "" Then value = "False"
-            N.InnerXml = value
+            N.InnerText = value
         Catch ex As Exception
             N.InnerXml = ""
         End Try

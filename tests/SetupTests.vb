@@ -21,10 +21,13 @@ Public Class SetupTests
             Dim Window = TestSite.StartWindow()
             Dim Key = TestSite.Key("Default Values", "AppDataBaseFF")
             Assert.Equal("", GetSetting(Key))
+            TypePrefix = "tp" : TrackUrl = "tu" : ValueAlpha = "va" : ValuePrefix = "vp" : ZoneText = "zt" : AppConnect = "ac"
             Window.btnCancel.PerformClick()
             Assert.True(Window.IsDisposed)
             LoadConfigFile()
             Assert.Equal("False", GetSetting(Key))
+            ReadConfigValues()
+            Assert.Equal({"tp", "tu", "va", "vp", "zt", "ac"}, {TypePrefix, TrackUrl, ValueAlpha, ValuePrefix, ZoneText, AppConnect})
         End Using
     End Sub
 
@@ -52,6 +55,10 @@ Public Class SetupTests
             WriteSetting(Key, "value")
             LoadConfigFile()
             Assert.Equal("value", GetSetting(Key))
+            Dim NeverRead = TestSite.Key("SoltaRix", "Never Read")
+            WriteSetting(NeverRead, "written")
+            LoadConfigFile()
+            Assert.Equal("written", GetSetting(NeverRead))
         End Using
     End Sub
 
