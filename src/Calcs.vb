@@ -350,10 +350,12 @@ Public Module Calcs
             If File.Exists(sTargetPath) = False Then
                 DownLoadFile("SoltaRix.accde", AppData)
             End If
-            File.Copy(AppData & "\SoltaRix.accde", AppData & "\Logic.accdb", True)
-            File.Delete(AppData & "\SoltaRix.accde")
-            ExportDatabase = "False"
-            WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "EDB", AES_Encrypt(ExportDatabase, ExportPassword))
+            If File.Exists(sTargetPath) Then
+                File.Copy(AppData & "\SoltaRix.accde", AppData & "\Logic.accdb", True)
+                File.Delete(AppData & "\SoltaRix.accde")
+                ExportDatabase = "False"
+                WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "SoltaRix" & CP & "EDB", AES_Encrypt(ExportDatabase, ExportPassword))
+            End If
         End If
         If File.Exists(AppFolder & "\Developer.txt") Then
             IsDeveloper = True
@@ -562,6 +564,7 @@ Public Module Calcs
             writer2.Write(msg2)
             writer2.Close()
             f2.Close()
+            Exit Sub
         End If
         If WritingLog = False Then
             WritingLog = True
