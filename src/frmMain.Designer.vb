@@ -28,7 +28,7 @@ Partial Class frmMain
         Me.btnDownloadZDinstall = New System.Windows.Forms.Button()
         Me.btnRunInstall = New System.Windows.Forms.Button()
         Me.lblDownload = New System.Windows.Forms.Label()
-        Me.cbxSavePassword = New System.Windows.Forms.CheckBox()
+        Me.cbxAgree = New System.Windows.Forms.CheckBox()
         Me.txtDisclosure = New System.Windows.Forms.TextBox()
         Me.lblProgress = New System.Windows.Forms.Label()
         Me.pbrProgress = New System.Windows.Forms.ProgressBar()
@@ -112,18 +112,18 @@ Partial Class frmMain
         Me.lblDownload.TabIndex = 18
         Me.lblDownload.Text = "No trial downloads are available for ZDfileSentinel"
         '
-        'cbxSavePassword
+        'cbxAgree
         '
-        Me.cbxSavePassword.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cbxSavePassword.ForeColor = System.Drawing.Color.Blue
-        Me.cbxSavePassword.Location = New System.Drawing.Point(20, 183)
-        Me.cbxSavePassword.Name = "cbxSavePassword"
-        Me.cbxSavePassword.Size = New System.Drawing.Size(673, 28)
-        Me.cbxSavePassword.TabIndex = 282
-        Me.cbxSavePassword.Text = " I AGREE TO THESE STATEMENTS"
-        Me.cbxSavePassword.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.MyToolTips.SetToolTip(Me.cbxSavePassword, "Select if you agree to these statements.")
-        Me.cbxSavePassword.UseVisualStyleBackColor = True
+        Me.cbxAgree.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cbxAgree.ForeColor = System.Drawing.Color.Blue
+        Me.cbxAgree.Location = New System.Drawing.Point(20, 183)
+        Me.cbxAgree.Name = "cbxAgree"
+        Me.cbxAgree.Size = New System.Drawing.Size(673, 28)
+        Me.cbxAgree.TabIndex = 282
+        Me.cbxAgree.Text = " I AGREE TO THESE STATEMENTS"
+        Me.cbxAgree.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.MyToolTips.SetToolTip(Me.cbxAgree, "Select if you agree to these statements.")
+        Me.cbxAgree.UseVisualStyleBackColor = True
         '
         'txtDisclosure
         '
@@ -385,7 +385,7 @@ Partial Class frmMain
         Me.gbxSetup.Controls.Add(Me.Label5)
         Me.gbxSetup.Controls.Add(Me.pictureBox1)
         Me.gbxSetup.Controls.Add(Me.lblInstallation)
-        Me.gbxSetup.Controls.Add(Me.cbxSavePassword)
+        Me.gbxSetup.Controls.Add(Me.cbxAgree)
         Me.gbxSetup.Controls.Add(Me.txtVersion)
         Me.gbxSetup.Controls.Add(Me.txtDisclosure)
         Me.gbxSetup.Controls.Add(Me.lblDataSafe)
@@ -439,7 +439,7 @@ Partial Class frmMain
     Friend WithEvents btnRunInstall As Button
     Private WithEvents lblDownload As Label
     Private WithEvents pictureBox1 As PictureBox
-    Friend WithEvents cbxSavePassword As CheckBox
+    Friend WithEvents cbxAgree As CheckBox
     Friend WithEvents txtDisclosure As TextBox
     Friend WithEvents lblProgress As Label
     Friend WithEvents pbrProgress As ProgressBar

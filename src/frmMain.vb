@@ -13,8 +13,8 @@ Public Class frmMain
         Me.Close()
     End Sub
 
-    Private Sub cbxSavePassword_CheckedChanged(sender As Object, e As EventArgs) Handles cbxSavePassword.CheckedChanged
-        btnDownloadZDinstall.Visible = cbxSavePassword.Checked
+    Private Sub cbxAgree_CheckedChanged(sender As Object, e As EventArgs) Handles cbxAgree.CheckedChanged
+        btnDownloadZDinstall.Visible = cbxAgree.Checked
     End Sub
 
     Private Sub btnDownloadZDinstall_Click(sender As Object, e As EventArgs) Handles btnDownloadZDinstall.Click

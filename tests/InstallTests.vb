@@ -9,9 +9,9 @@ Public Class InstallTests
     Public Sub AgreeingShowsTheDownloadButton()
         Using Site = NewSite(), Window = TestSite.StartWindow()
             Assert.False(Window.btnDownloadZDinstall.Visible)
-            Window.cbxSavePassword.Checked = True
+            Window.cbxAgree.Checked = True
             Assert.True(Window.btnDownloadZDinstall.Visible)
-            Window.cbxSavePassword.Checked = False
+            Window.cbxAgree.Checked = False
             Assert.False(Window.btnDownloadZDinstall.Visible)
         End Using
     End Sub
@@ -19,7 +19,7 @@ Public Class InstallTests
     <Fact>
     Public Sub DownloadFetchesTheInstallAndRunInstallStartsIt()
         Using Site = NewSite(), Window = TestSite.StartWindow()
-            Window.cbxSavePassword.Checked = True
+            Window.cbxAgree.Checked = True
             Window.btnDownloadZDinstall.PerformClick()
             Assert.True(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Process/ZDinstall.exe")))
             Assert.True(Window.btnRunInstall.Visible And Window.btnRunInstall.Enabled)
@@ -36,8 +36,8 @@ Public Class InstallTests
     <Fact>
     Public Sub EnterAfterAgreeingDownloadsAndKeepsTheWindowOpen()
         Using Site = NewSite(), Window = TestSite.StartWindow()
-            Window.cbxSavePassword.Checked = True
-            Window.cbxSavePassword.Focus()
+            Window.cbxAgree.Checked = True
+            Window.cbxAgree.Focus()
             GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Window, {Keys.Enter})
             Assert.False(Window.IsDisposed)
             Assert.True(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Process/ZDinstall.exe")))
@@ -48,7 +48,7 @@ Public Class InstallTests
     Public Sub DownloadWithTheSiteDownLeavesRunInstallOff()
         Using Site = NewSite(), Window = TestSite.StartWindow()
             Site.Dispose()
-            Window.cbxSavePassword.Checked = True
+            Window.cbxAgree.Checked = True
             Window.btnDownloadZDinstall.PerformClick()
             Assert.False(IO.File.Exists(IO.Path.Combine(Site.AppDir, "Process/ZDinstall.exe")))
             Assert.False(Window.btnRunInstall.Visible Or Window.btnRunInstall.Enabled)
