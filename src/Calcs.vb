@@ -366,11 +366,11 @@ Public Module Calcs
         Select Case FormatMode
             Case "Triage"
                 Dim URL As String = SiteUrl & iFileNameD
-                Dim VAX As New Net.WebClient
+                Dim Client As New Net.WebClient
                 Try
                     If iFileNameD = "SoltaRix.accde" Then
-                        VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    Else : VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
+                        Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
+                    Else : Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     End If
                 Catch ex As Net.WebException
                     Dim Y As String = ex.Message
@@ -379,11 +379,11 @@ Public Module Calcs
             Case "Contososoftware"
             Case Else
                 Dim URL As String = SiteUrl & iFileNameD
-                Dim VAX As New Net.WebClient
+                Dim Client As New Net.WebClient
                 Try
                     If iFileNameD = "SoltaRix.accde" Then
-                        VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    Else : VAX.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
+                        Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
+                    Else : Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                     End If
                 Catch ex As Net.WebException
                     Dim X As String = ex.Message
@@ -424,18 +424,18 @@ Public Module Calcs
     End Sub
     Function AES_Encrypt(ByVal input As String, ByVal pass As String) As String
         Dim AES As New System.Security.Cryptography.RijndaelManaged
-        Dim Hash_AES As New System.Security.Cryptography.MD5CryptoServiceProvider
+        Dim Hash_MD5 As New System.Security.Cryptography.MD5CryptoServiceProvider
         Dim encrypted As String = ""
         Try
             Dim hash(31) As Byte
-            Dim temp As Byte() = Hash_AES.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(pass))
+            Dim temp As Byte() = Hash_MD5.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(pass))
             Array.Copy(temp, 0, hash, 0, 16)
             Array.Copy(temp, 0, hash, 15, 16)
             AES.Key = hash
             AES.Mode = System.Security.Cryptography.CipherMode.ECB
-            Dim DESEncrypter As System.Security.Cryptography.ICryptoTransform = AES.CreateEncryptor
+            Dim Encryptor As System.Security.Cryptography.ICryptoTransform = AES.CreateEncryptor
             Dim Buffer As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(input)
-            encrypted = Convert.ToBase64String(DESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
+            encrypted = Convert.ToBase64String(Encryptor.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return encrypted
         Catch ex As Exception
             Return ""
@@ -443,18 +443,18 @@ Public Module Calcs
     End Function
     Function AES_Decrypt(ByVal iName As String, ByVal input As String, ByVal pass As String) As String
         Dim AES As New System.Security.Cryptography.RijndaelManaged
-        Dim Hash_AES As New System.Security.Cryptography.MD5CryptoServiceProvider
+        Dim Hash_MD5 As New System.Security.Cryptography.MD5CryptoServiceProvider
         Dim decrypted As String = ""
         Try
             Dim hash(31) As Byte
-            Dim temp As Byte() = Hash_AES.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(pass))
+            Dim temp As Byte() = Hash_MD5.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(pass))
             Array.Copy(temp, 0, hash, 0, 16)
             Array.Copy(temp, 0, hash, 15, 16)
             AES.Key = hash
             AES.Mode = System.Security.Cryptography.CipherMode.ECB
-            Dim DESDecrypter As System.Security.Cryptography.ICryptoTransform = AES.CreateDecryptor
+            Dim Decryptor As System.Security.Cryptography.ICryptoTransform = AES.CreateDecryptor
             Dim Buffer As Byte() = Convert.FromBase64String(input)
-            decrypted = System.Text.ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
+            decrypted = System.Text.ASCIIEncoding.ASCII.GetString(Decryptor.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return decrypted
         Catch ex As Exception
             Return ""
@@ -486,8 +486,8 @@ Public Module Calcs
             Try
                 Log = False
 
-                Dim processor_speed As Double = (Date.Now - New Date(Now.Year, Now.Month, Now.Day)).TotalSeconds
-                Dim _FormatTime As String = processor_speed.ToString("#,##0")
+                Dim SecondsToday As Double = (Date.Now - New Date(Now.Year, Now.Month, Now.Day)).TotalSeconds
+                Dim _FormatTime As String = SecondsToday.ToString("#,##0")
                 EndTime = Now
                 TimeSpan = EndTime - StartTime
 
