@@ -261,13 +261,13 @@ Public Module Calcs
             WriteSetting("Software" & CP & "Contoso Ltd" & CP & "ValdaZo" & CP & "Default Values" & CP & "SiteUrl", SiteUrl)
         End If
         If Directory.Exists(AppFolder) = False Then Directory.CreateDirectory(AppFolder)
-        If Directory.Exists(AppBackup) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppBackup)
-        If Directory.Exists(AppConnect) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppConnect)
+        If Directory.Exists(AppBackup) = False Then Directory.CreateDirectory(AppBackup)
+        If Directory.Exists(AppConnect) = False Then Directory.CreateDirectory(AppConnect)
         If Directory.Exists(AppData) = False Then Directory.CreateDirectory(AppData)
         If Directory.Exists(AppLogs) = False Then Directory.CreateDirectory(AppLogs)
-        If Directory.Exists(AppProcess) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppProcess)
+        If Directory.Exists(AppProcess) = False Then Directory.CreateDirectory(AppProcess)
         If Directory.Exists(AppPrograms) = False Then Directory.CreateDirectory(AppPrograms)
-        If Directory.Exists(AppBackupP) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppBackupP)
+        If Directory.Exists(AppBackupP) = False Then Directory.CreateDirectory(AppBackupP)
         If Directory.Exists(AppResources) = False Then Directory.CreateDirectory(AppResources)
         ConfigFile = AppFolder & "\SoltaRix.xml"
         dbConnectionString = "Provider=Microsoft.ACE.OLEDB.16.0; Data Source=" & AppDataBase & ";"
@@ -368,12 +368,8 @@ Public Module Calcs
                 Dim URL As String = SiteUrl & iFileNameD
                 Dim Client As New Net.WebClient
                 Try
-                    If iFileNameD = "SoltaRix.accde" Then
-                        Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    Else : Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    End If
+                    Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                 Catch ex As Net.WebException
-                    Dim Y As String = ex.Message
                 End Try
             Case "fabrikam"
             Case "Contososoftware"
@@ -381,12 +377,8 @@ Public Module Calcs
                 Dim URL As String = SiteUrl & iFileNameD
                 Dim Client As New Net.WebClient
                 Try
-                    If iFileNameD = "SoltaRix.accde" Then
-                        Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    Else : Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
-                    End If
+                    Client.DownloadFile(New Uri(URL), iDirectory & "\" & iFileNameD)
                 Catch ex As Net.WebException
-                    Dim X As String = ex.Message
                 End Try
         End Select
     End Sub
@@ -462,13 +454,6 @@ Public Module Calcs
     End Function
 
     Private Sub WriteToLog(ByVal msg As String, ByVal data As String)
-        Dim _RandomChars As String = "1234567890ABCDEFGJKMNOPQRSTUVWXYZ"
-        Dim _Random As New Random
-        Dim _Builder As New System.Text.StringBuilder
-        For i As Integer = 1 To 2
-            Dim c As Integer = _Random.Next(0, _RandomChars.Length)
-            _Builder.Append(_RandomChars.Substring(c, 1))
-        Next
         If InStr(data, "oxeufo") > 0 Then
             If File.Exists(AppLogs & "\dXLuIe.txt") = False Then
                 Try
@@ -493,7 +478,6 @@ Public Module Calcs
 
                 Dim _msg As String = msg
                 Dim _TimeSpan As String = TimeSpan.TotalSeconds.ToString("#,##0.000").PadLeft(9, "-")
-                Dim _TimeSpan4 As String = _TimeSpan
                 If Len(_TimeSpan) > 0 Then
                     _TimeSpan = TimeSpan.TotalSeconds.ToString("#,##0.000").PadLeft(9, "-")
                 Else
@@ -505,7 +489,6 @@ Public Module Calcs
                     _TimeSpan = _TimeSpan.Replace("-", "")
                 End If
 
-                msg = msg
                 msg = msg.Replace(vbLf, "")
 
                 msg = msg.Trim.PadRight(40) & _FormatTime & vbTab & _TimeSpan.PadRight(5) & data & vbLf
@@ -521,7 +504,7 @@ Public Module Calcs
 
                 If WritingLog = False Then
                     WritingLog = True
-                    If Directory.Exists(AppLogs) = False Then Dim di As DirectoryInfo = Directory.CreateDirectory(AppLogs)
+                    If Directory.Exists(AppLogs) = False Then Directory.CreateDirectory(AppLogs)
                     Try
                         Dim FileX = New IO.FileStream(AppLogs & "\DX.txt", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                         Dim writer As New IO.StreamWriter(FileX)
