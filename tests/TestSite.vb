@@ -24,9 +24,7 @@ Friend Class TestSite
         Server.Start()
         ConfigFile = AppDir & "\SoltaRix.xml"
         LoadConfigFile()
-        GetSetting(Key("Default Values", "AppFolder"))
         WriteSetting(Key("Default Values", "AppFolder"), AppDir)
-        GetSetting(Key("Default Values", "SiteUrl"))
         WriteSetting(Key("Default Values", "SiteUrl"), Url)
     End Sub
 
